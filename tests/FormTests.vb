@@ -127,8 +127,7 @@ Public Class FormTests
         OpenAndInstall("1.9.0.0")
         PublishApp("1.10.0.0")
         'Проверка состояния по таймеру программы
-        form.tmr_restart.Interval = 100
-        AndWaitStatus(Sub() Return)
+        AndWaitStatus(Sub() form.tmr_restart.Interval = 100)
         form.tmr_restart.Interval = 60000
         Assert.Equal("btn_update btn_delete btn_start", EnabledButtons())
 
