@@ -327,7 +327,7 @@ Public Class Form1
 
         Finally
             'Освобождаем ресурс
-            If Not p.HasExited Then p.Dispose()
+            If p.HasExited Then p.Dispose()
         End Try
     End Function
 #End Region

@@ -120,6 +120,11 @@ Public Class FormTests
         Assert.Equal(tempBefore, TempFolders())
         Assert.Equal("1.2.0.0", form.lbl_version_locale.Text)
         Assert.Equal("btn_delete btn_start", EnabledButtons())
+
+        'Убитый процесс освобождается
+        Dim killed As Process = StartRunningApp()
+        form.GetType().GetMethod("KillProcesses", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {killed})
+        Assert.Throws(Of InvalidOperationException)(Function() killed.HasExited)
     End Sub
 
     <Fact>
