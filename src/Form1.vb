@@ -6,7 +6,7 @@ Public Class Form1
     'Название исполняемого файла
     Private Const APP_FILE_NAME As String = "Tachograph Master.exe"
     'Название процесса
-    Private Const APP_NANE As String = "Tachograph Master"
+    Private Const APP_NAME As String = "Tachograph Master"
     'Название иконок
     Private Const SHORTCUT_NAME As String = "Тахограф мастер.lnk"
     Private Const SHORTCUT_DESCRIPTION As String = "Запуск Тахограф-мастер"
@@ -183,9 +183,9 @@ Public Class Form1
 
             'Обновим данные в комментариях
             If CType(sender, Control).Name = "btn_setup" Then
-                lbl_share.Text = $"Установка {APP_NANE}"
+                lbl_share.Text = $"Установка {APP_NAME}"
             Else
-                lbl_share.Text = $"Обновление {APP_NANE}"
+                lbl_share.Text = $"Обновление {APP_NAME}"
             End If
             lbl_share.Visible = True
             pb_share.Value = 0
@@ -200,7 +200,7 @@ Public Class Form1
             '**** Закрыть все процессы, если они есть ****
             If Await AppRunningAsync() Then
 
-                If MsgBox($"Необходимо закрыть приложение ""{APP_NANE}""{ControlChars.CrLf}" +
+                If MsgBox($"Необходимо закрыть приложение ""{APP_NAME}""{ControlChars.CrLf}" +
                           $"Если продолжить - приложение будет закрыто принудительно, все не сохраненные данные будут потеряны.{ControlChars.CrLf}" +
                           $"Продолжить?",
                     MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
@@ -311,7 +311,7 @@ Public Class Form1
     End Function
 
     Private Function GetProcesses() As Process()
-        Return Process.GetProcessesByName(APP_NANE)
+        Return Process.GetProcessesByName(APP_NAME)
     End Function
 
     Private Function KillProcesses(p As Process) As Boolean
@@ -377,14 +377,14 @@ Public Class Form1
             'Блокируем интерфейс
             Call BlockedInterface()
 
-            If MsgBox($"Программа ""{APP_NANE}"" будет полностью удалена.{ControlChars.NewLine}Удалить программу?",
+            If MsgBox($"Программа ""{APP_NAME}"" будет полностью удалена.{ControlChars.NewLine}Удалить программу?",
                       MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                 GoTo Finish
             End If
 
 
             'Обновим данные в комментариях
-            lbl_share.Text = $"Удаление программы: {APP_NANE}"
+            lbl_share.Text = $"Удаление программы: {APP_NAME}"
             lbl_share.Visible = True
             pb_share.Value = 0
             pb_share.Visible = True
