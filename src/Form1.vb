@@ -131,7 +131,7 @@ Public Class Form1
         Return My.Computer.FileSystem.CombinePath(My.Computer.FileSystem.SpecialDirectories.ProgramFiles, "TachoMaster")
     End Function
 
-    Private Function GetShortcutPath_Desctop() As String
+    Private Function GetShortcutPath_Desktop() As String
         Return My.Computer.FileSystem.CombinePath(My.Computer.FileSystem.SpecialDirectories.Desktop, Form1.SHORTCUT_NAME)
     End Function
 
@@ -425,7 +425,7 @@ Public Class Form1
             '**** Удаление иконок ****
             lbl_step.Text = "Удаление иконок"
             pb_step.Value = 0
-            Dim fl As New FileInfo(GetShortcutPath_Desctop())
+            Dim fl As New FileInfo(GetShortcutPath_Desktop())
             If fl.Exists Then
                 fl.Delete()
             End If
